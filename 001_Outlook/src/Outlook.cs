@@ -44,37 +44,37 @@ namespace Outlook
 		/// assigned, so a callback can arrive early. Also, the delegates for the other events on
 		/// this helper are never set. In both cases the event is simply dropped.
 		/// </summary>
-		public void BeforeSize(bool Cancel)
+		public void BeforeSize(ref bool Cancel)
 		{
 			if (m_BeforeSizeDelegate != null)
-				m_BeforeSizeDelegate(Cancel);
+				m_BeforeSizeDelegate(ref Cancel);
 		}
 
 		/// <summary>
-		/// Forwards Cancel to the handler unchanged, like BeforeSize.
+		/// Forwards Cancel to the handler by reference, like BeforeSize.
 		/// </summary>
-		public void BeforeMove(bool Cancel)
+		public void BeforeMove(ref bool Cancel)
 		{
 			if (m_BeforeMoveDelegate != null)
-				m_BeforeMoveDelegate(Cancel);
+				m_BeforeMoveDelegate(ref Cancel);
 		}
 
 		/// <summary>
-		/// Forwards Cancel to the handler unchanged, like BeforeSize.
+		/// Forwards Cancel to the handler by reference, like BeforeSize.
 		/// </summary>
-		public void BeforeMinimize(bool Cancel)
+		public void BeforeMinimize(ref bool Cancel)
 		{
 			if (m_BeforeMinimizeDelegate != null)
-				m_BeforeMinimizeDelegate(Cancel);
+				m_BeforeMinimizeDelegate(ref Cancel);
 		}
 
 		/// <summary>
-		/// Forwards Cancel to the handler unchanged, like BeforeSize.
+		/// Forwards Cancel to the handler by reference, like BeforeSize.
 		/// </summary>
-		public void BeforeMaximize(bool Cancel)
+		public void BeforeMaximize(ref bool Cancel)
 		{
 			if (m_BeforeMaximizeDelegate != null)
-				m_BeforeMaximizeDelegate(Cancel);
+				m_BeforeMaximizeDelegate(ref Cancel);
 		}
 
 		/// <summary>
@@ -506,7 +506,6 @@ namespace Outlook
 
 		public void Dispose()
 		{
-			Finalize();
 			GC.SuppressFinalize(this);
 		}
 	}
@@ -559,7 +558,6 @@ namespace Outlook
 
 		public void Dispose()
 		{
-			Finalize();
 			GC.SuppressFinalize(this);
 		}
 	}
@@ -778,7 +776,6 @@ namespace Outlook
 
 		public void Dispose()
 		{
-			Finalize();
 			GC.SuppressFinalize(this);
 		}
 	}
@@ -1001,7 +998,6 @@ namespace Outlook
 
 		public void Dispose()
 		{
-			Finalize();
 			GC.SuppressFinalize(this);
 		}
 	}

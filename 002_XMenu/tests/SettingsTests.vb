@@ -1,0 +1,70 @@
+''' <summary>
+''' The settings store and the tray menu it drives, each test in a fresh folder of its own.
+''' </summary>
+Public Class SettingsTests
+
+    Private folder As String
+
+    <SetUp>
+    Public Sub UseFreshFolder()
+        folder = IO.Path.Combine(IO.Path.GetTempPath(), "XMenu.Tests." & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Environment.CurrentDirectory = folder
+        myPrefs = New XMLSettings.Settings("XMenuSettings")
+    End Sub
+
+    <TearDown>
+    Public Sub RemoveFolder()
+        Environment.CurrentDirectory = IO.Path.GetTempPath()
+        IO.Directory.Delete(folder, True)
+    End Sub
+
+    <Test>
+    Public Sub SettingsRoundTripThroughTheFile()
+        myPrefs.SaveSettingStr("Preferences", "IconMenu", "0")
+        myPrefs.SaveSettingInt("Preferences", "KeyCombo", 131137)
+        myPrefs.SaveSettingStr("Preferences", "IconMenu", "1")
+        myPrefs.SaveSettingStr("DisplayOrder", "3", "Word")
+
+        Dim reread As New XMLSettings.Settings("XMenuSettings")
+        Assert.That(reread.GetSettingStr("Preferences", "IconMenu", "x"), [Is].EqualTo("1"))
+        Assert.That(reread.GetSettingInt("Preferences", "KeyCombo", 0), [Is].EqualTo(131137))
+        Assert.That(reread.GetSettingStr("Preferences", "Missing", "default"), [Is].EqualTo("default"))
+        Dim all(,) As String = reread.GetSettingAll("Preferences")
+        Assert.That(all.GetUpperBound(0), [Is].EqualTo(1), "a saved key is changed in place, not added twice")
+        Assert.That(all(1, 0) & "=" & all(1, 1), [Is].EqualTo("KeyCombo=131137"))
+    End Sub
+
+    <Test>
+    Public Sub GetSettingAllIsNothingForAMissingOrEmptiedSection()
+        Assert.That(myPrefs.GetSettingAll("CustomEntry"), [Is].Null)
+        myPrefs.SaveSettingStr("CustomEntry", "Editor", "1")
+        myPrefs.DeleteKey("CustomEntry", "Editor")
+        myPrefs.DeleteKey("CustomEntry", "Absent")
+        Assert.That(myPrefs.GetSettingAll("CustomEntry"), [Is].Null)
+    End Sub
+
+    <Test>
+    Public Sub MenuFollowsBuiltInsDisplayOrderAndCustomEntries()
+        myPrefs.SaveSettingStr("BuiltIn", "Mail", "0")
+        myPrefs.SaveSettingStr("BuiltIn", "Calculator", "1")
+        myPrefs.SaveSettingStr("DisplayOrder", "2", "Notepad")
+        myPrefs.SaveSettingStr("DisplayOrder", "3", ">   Calculator")
+        myPrefs.SaveSettingStr("CustomEntry", "Editor", "1")
+        myPrefs.SaveSettingStr("CustomEntry", "Hidden", "0")
+
+        Dim tray As New form_NoteIcon
+        tray.generateMenu()
+
+        Dim names As New Collections.Generic.List(Of String)
+        For Each item As ToolStripItem In tray.cmenu_Tray.Items
+            names.Add(If(TypeOf item Is ToolStripSeparator, "-", item.Text))
+        Next
+        Assert.That(names, [Is].EqualTo(New String() {"Quit", "Configure", "-", "Notepad", "Word", "Excel", "Appointment", "Editor"}))
+        Dim notepad As ToolStripMenuItem = CType(tray.cmenu_Tray.Items(3), ToolStripMenuItem)
+        Assert.That(notepad.DropDownItems.Count, [Is].EqualTo(1))
+        Assert.That(notepad.DropDownItems(0).Text, [Is].EqualTo("Calculator"))
+        tray.Dispose()
+    End Sub
+
+End Class
