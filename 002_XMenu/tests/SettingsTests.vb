@@ -67,4 +67,27 @@ Public Class SettingsTests
         tray.Dispose()
     End Sub
 
+    <Test>
+    Public Sub MenuItemsLaunchTheirProgramsAndOfficeObjects()
+        Dim logFile As String = IO.Path.Combine(folder, "standins.log")
+        Environment.SetEnvironmentVariable("XMENU_STANDIN_LOG", logFile)
+        myPrefs.SaveSettingStr("BuiltIn", "Task", "1")
+        Dim tray As New form_NoteIcon
+        tray.generateMenu()
+        For Each name As String In New String() {"Word", "Task", "Notepad"}
+            For Each item As ToolStripItem In tray.cmenu_Tray.Items
+                If item.Text = name Then item.PerformClick()
+            Next
+        Next
+        tray.Dispose()
+
+        Dim deadline As Date = Now.AddSeconds(10)
+        Do Until IO.File.Exists(logFile) AndAlso IO.File.ReadAllText(logFile).Contains("notepad.exe") OrElse Now > deadline
+            Threading.Thread.Sleep(50)
+        Loop
+        Assert.That(IO.File.ReadAllLines(logFile), [Is].EquivalentTo(New String() { _
+            "Word.Application Visible=True", "Word.Application Documents.Add", _
+            "Outlook.Application CreateItem(3).Display", "notepad.exe "}))
+    End Sub
+
 End Class
