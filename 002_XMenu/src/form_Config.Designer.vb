@@ -356,7 +356,6 @@ Partial Class form_Config
         Me.GroupBox3.Controls.Add(Me.lbox_CustomItems)
         Me.GroupBox3.Controls.Add(Me.btn_Add)
         Me.GroupBox3.Controls.Add(Me.btn_Delete)
-        Me.GroupBox3.Enabled = False
         Me.GroupBox3.Location = New System.Drawing.Point(216, 236)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New System.Drawing.Size(344, 204)

@@ -29,6 +29,7 @@ Public Class form_Config
     Private Sub btn_Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Add.Click
 
         lbox_CustomItems.Items.Add("something new")
+        menuChanged = True
 
     End Sub
 
@@ -41,8 +42,8 @@ Public Class form_Config
         Dim selAppend As String
         Dim selPos As Integer = lbox_DisplayOrder.SelectedIndex
         Dim selItem As String = lbox_DisplayOrder.SelectedItem.ToString
-        ' The prefix becomes part of the item text and is saved with it, so the entry no longer
-        ' equals its plain name.
+        ' The prefix becomes part of the item text and is saved with it; Load matches the entry
+        ' by its plain name.
         selAppend = ">   " & selItem
 
         lbox_DisplayOrder.Items.RemoveAt(selPos)
@@ -100,7 +101,9 @@ Public Class form_Config
             myPrefs.SaveSettingStr("BuiltIn", "HyperTerminal", cbox_HyperTerm.CheckState)
         ElseIf whichSettings = "CustomEntry" Then
             If lbox_CustomItems.Items.Count <> 0 Then
-
+                For k = 0 To lbox_CustomItems.Items.Count - 1
+                    myPrefs.SaveSettingStr("CustomEntry", lbox_CustomItems.Items(k), IIf(lbox_CustomItems.GetItemChecked(k), "1", "0"))
+                Next
             End If
         ElseIf whichSettings = "CustomAction" Then
 
@@ -228,8 +231,8 @@ Public Class form_Config
             For j = ckeys.GetLowerBound(0) To ckeys.GetUpperBound(0)
                 ' A checkbox handler may already have appended this name. It is removed first so
                 ' the entry appears once, at its stored position.
-                If lbox_DisplayOrder.Items.Contains(ckeys(j, 1)) Then
-                    lbox_DisplayOrder.Items.RemoveAt(lbox_DisplayOrder.Items.IndexOf(ckeys(j, 1)))
+                If lbox_DisplayOrder.Items.Contains(ckeys(j, 1).Replace(">   ", "")) Then
+                    lbox_DisplayOrder.Items.RemoveAt(lbox_DisplayOrder.Items.IndexOf(ckeys(j, 1).Replace(">   ", "")))
                 End If
                 ' ckeys(j, 0) is the stored position and is converted implicitly. A position past
                 ' the end of the list, or a non-numeric key, throws, and the entry is appended
@@ -427,6 +430,7 @@ Public Class form_Config
         If lbox_DisplayOrder.SelectedIndex = lbox_DisplayOrder.Items.Count - 1 Then
             btn_Down.Enabled = False
         End If
+        btn_Indent.Enabled = lbox_DisplayOrder.SelectedIndex > 2
     End Sub
 
     Private Sub btn_Down_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Down.Click

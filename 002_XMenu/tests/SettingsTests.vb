@@ -1,23 +1,8 @@
 ''' <summary>
-''' The settings store and the tray menu it drives, each test in a fresh folder of its own.
+''' The settings store, and the tray menu it drives and launches.
 ''' </summary>
 Public Class SettingsTests
-
-    Private folder As String
-
-    <SetUp>
-    Public Sub UseFreshFolder()
-        folder = IO.Path.Combine(IO.Path.GetTempPath(), "XMenu.Tests." & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(folder)
-        Environment.CurrentDirectory = folder
-        myPrefs = New XMLSettings.Settings("XMenuSettings")
-    End Sub
-
-    <TearDown>
-    Public Sub RemoveFolder()
-        Environment.CurrentDirectory = IO.Path.GetTempPath()
-        IO.Directory.Delete(folder, True)
-    End Sub
+    Inherits FreshFolderTest
 
     <Test>
     Public Sub SettingsRoundTripThroughTheFile()
