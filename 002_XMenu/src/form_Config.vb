@@ -277,8 +277,17 @@ Public Class form_Config
     End Sub
 
     ''' <summary>
+    ''' Removes the display entry of an unchecked item, indented or not.
+    ''' </summary>
+    Private Sub removeEntry(ByVal name As String)
+        For i As Integer = lbox_DisplayOrder.Items.Count - 1 To 2 Step -1
+            If lbox_DisplayOrder.Items(i).ToString.Replace(">   ", "") = name Then lbox_DisplayOrder.Items.RemoveAt(i)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' The text added here must exactly match the text stored under DisplayOrder and matched by
-    ''' Remove. It differs from the BuiltIn key for some boxes, for example Mail adds "Email" and
+    ''' removeEntry. It differs from the BuiltIn key for some boxes, for example Mail adds "Email" and
     ''' Cmd adds "Command Prompt".
     ''' </summary>
     Private Sub cbox_Word_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbox_Word.CheckedChanged
@@ -287,7 +296,7 @@ Public Class form_Config
         If cbox_Word.Checked = valChecked Then
             lbox_DisplayOrder.Items.Add("Word")
         Else
-            lbox_DisplayOrder.Items.Remove("Word")
+            removeEntry("Word")
         End If
     End Sub
 
@@ -297,7 +306,7 @@ Public Class form_Config
         If cbox_Excel.Checked = valChecked Then
             lbox_DisplayOrder.Items.Add("Excel")
         Else
-            lbox_DisplayOrder.Items.Remove("Excel")
+            removeEntry("Excel")
         End If
     End Sub
 
@@ -307,7 +316,7 @@ Public Class form_Config
         If cbox_Powerpoint.Checked = valChecked Then
             lbox_DisplayOrder.Items.Add("Powerpoint")
         Else
-            lbox_DisplayOrder.Items.Remove("Powerpoint")
+            removeEntry("Powerpoint")
         End If
     End Sub
 
@@ -317,7 +326,7 @@ Public Class form_Config
         If cbox_Mail.Checked = valChecked Then
             lbox_DisplayOrder.Items.Add("Email")
         Else
-            lbox_DisplayOrder.Items.Remove("Email")
+            removeEntry("Email")
         End If
     End Sub
 
@@ -327,7 +336,7 @@ Public Class form_Config
         If cbox_Appointment.Checked = valChecked Then
             lbox_DisplayOrder.Items.Add("Appointment")
         Else
-            lbox_DisplayOrder.Items.Remove("Appointment")
+            removeEntry("Appointment")
         End If
     End Sub
 
@@ -337,7 +346,7 @@ Public Class form_Config
         If cbox_Task.Checked = valChecked Then
             lbox_DisplayOrder.Items.Add("Task")
         Else
-            lbox_DisplayOrder.Items.Remove("Task")
+            removeEntry("Task")
         End If
     End Sub
 
@@ -347,7 +356,7 @@ Public Class form_Config
         If cbox_Notepad.Checked = valChecked Then
             lbox_DisplayOrder.Items.Add("Notepad")
         Else
-            lbox_DisplayOrder.Items.Remove("Notepad")
+            removeEntry("Notepad")
         End If
     End Sub
 
@@ -357,7 +366,7 @@ Public Class form_Config
         If cbox_Wordpad.Checked = valChecked Then
             lbox_DisplayOrder.Items.Add("Wordpad")
         Else
-            lbox_DisplayOrder.Items.Remove("Wordpad")
+            removeEntry("Wordpad")
         End If
     End Sub
 
@@ -367,7 +376,7 @@ Public Class form_Config
         If cbox_Calc.Checked = valChecked Then
             lbox_DisplayOrder.Items.Add("Calculator")
         Else
-            lbox_DisplayOrder.Items.Remove("Calculator")
+            removeEntry("Calculator")
         End If
     End Sub
 
@@ -377,7 +386,7 @@ Public Class form_Config
         If cbox_RDesktop.Checked = valChecked Then
             lbox_DisplayOrder.Items.Add("Remote Desktop")
         Else
-            lbox_DisplayOrder.Items.Remove("Remote Desktop")
+            removeEntry("Remote Desktop")
         End If
     End Sub
 
@@ -387,7 +396,7 @@ Public Class form_Config
         If cbox_Cmd.Checked = valChecked Then
             lbox_DisplayOrder.Items.Add("Command Prompt")
         Else
-            lbox_DisplayOrder.Items.Remove("Command Prompt")
+            removeEntry("Command Prompt")
         End If
     End Sub
 
@@ -397,7 +406,7 @@ Public Class form_Config
         If cbox_HyperTerm.Checked = valChecked Then
             lbox_DisplayOrder.Items.Add("HyperTerminal")
         Else
-            lbox_DisplayOrder.Items.Remove("HyperTerminal")
+            removeEntry("HyperTerminal")
         End If
     End Sub
 

@@ -39,6 +39,8 @@ Public Class ConfigTests
         Assert.That(myPrefs.GetSettingStr("CustomEntry", "something new", ""), [Is].EqualTo("1"))
         config = ShowConfig()
         Assert.That(Listed(config), [Is].EqualTo(expected), "an indented entry is listed once, where it was saved")
+        config.cbox_Excel.Checked = False
+        Assert.That(Listed(config), [Has].No.Member(">   Excel"), "unchecking an indented entry removes it")
         config.Dispose()
 
         Dim email As ToolStripMenuItem = CType(fNoteIcon.cmenu_Tray.Items(4), ToolStripMenuItem)
