@@ -48,6 +48,9 @@ class Program
 		inspector10.remove_Activate(activated);
 		inspectorOld.remove_Close(closed);
 		resultsEvents.remove_ItemAdd(added);
+		inspector10.Dispose();
+		inspectorOld.Dispose();
+		resultsEvents.Dispose();
 		int reached = inspector.Fire<InspectorEvents_10>(s => s.Activate())
 			+ inspector.Fire<InspectorEvents>(s => s.Close())
 			+ results.Fire<ResultsEvents>(s => s.ItemAdd("late"))

@@ -504,8 +504,27 @@ namespace Outlook
 			m_ConnectionPointContainer = (UCOMIConnectionPointContainer)pUnkCPContainer;
 		}
 
+		/// <summary>
+		/// Unadvises every helper still advised and resets the provider the way the last remove_
+		/// does, so that the next add_ runs Init again.
+		/// </summary>
+		private void Finalize()
+		{
+			lock (this)
+			{
+				if (m_ConnectionPoint != null)
+				{
+					foreach (InspectorEvents_10_SinkHelper tmpSinkHelper in m_aEventSinkHelpers)
+						m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
+					m_ConnectionPoint = null;
+					m_aEventSinkHelpers = null;
+				}
+			}
+		}
+
 		public void Dispose()
 		{
+			Finalize();
 			GC.SuppressFinalize(this);
 		}
 	}
@@ -556,8 +575,23 @@ namespace Outlook
 			m_ConnectionPointContainer = (UCOMIConnectionPointContainer)pUnkCPContainer;
 		}
 
+		private void Finalize()
+		{
+			lock (this)
+			{
+				if (m_ConnectionPoint != null)
+				{
+					foreach (_DInspectorEvents_SinkHelper tmpSinkHelper in m_aEventSinkHelpers)
+						m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
+					m_ConnectionPoint = null;
+					m_aEventSinkHelpers = null;
+				}
+			}
+		}
+
 		public void Dispose()
 		{
+			Finalize();
 			GC.SuppressFinalize(this);
 		}
 	}
@@ -774,8 +808,23 @@ namespace Outlook
 			m_ConnectionPointContainer = (UCOMIConnectionPointContainer)pUnkCPContainer;
 		}
 
+		private void Finalize()
+		{
+			lock (this)
+			{
+				if (m_ConnectionPoint != null)
+				{
+					foreach (InspectorEvents_SinkHelper tmpSinkHelper in m_aEventSinkHelpers)
+						m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
+					m_ConnectionPoint = null;
+					m_aEventSinkHelpers = null;
+				}
+			}
+		}
+
 		public void Dispose()
 		{
+			Finalize();
 			GC.SuppressFinalize(this);
 		}
 	}
@@ -996,8 +1045,23 @@ namespace Outlook
 			m_ConnectionPointContainer = (UCOMIConnectionPointContainer)pUnkCPContainer;
 		}
 
+		private void Finalize()
+		{
+			lock (this)
+			{
+				if (m_ConnectionPoint != null)
+				{
+					foreach (ResultsEvents_SinkHelper tmpSinkHelper in m_aEventSinkHelpers)
+						m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
+					m_ConnectionPoint = null;
+					m_aEventSinkHelpers = null;
+				}
+			}
+		}
+
 		public void Dispose()
 		{
+			Finalize();
 			GC.SuppressFinalize(this);
 		}
 	}

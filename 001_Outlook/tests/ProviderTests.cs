@@ -99,6 +99,24 @@ namespace Outlook.Tests
 		}
 
 		[Test]
+		public void Dispose_DetachesEverySubscription_AndAddConnectsAgain()
+		{
+			var container = new ConnectionPointContainer(typeof(InspectorEvents_10));
+			var provider = new InspectorEvents_10_EventProvider(container);
+			int activations = 0;
+			provider.add_Activate(() => activations++);
+			provider.add_Close(() => activations++);
+
+			provider.Dispose();
+			Assert.That(container.Fire<InspectorEvents_10>(s => { s.Activate(); s.Close(); }), Is.EqualTo(0));
+			Assert.That(activations, Is.EqualTo(0));
+
+			provider.add_Activate(() => activations++);
+			container.Fire<InspectorEvents_10>(s => s.Activate());
+			Assert.That(activations, Is.EqualTo(1));
+		}
+
+		[Test]
 		public void Remove_OfAnUnknownHandlerChangesNothing()
 		{
 			var container = new ConnectionPointContainer(typeof(InspectorEvents));

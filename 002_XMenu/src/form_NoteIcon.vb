@@ -112,7 +112,7 @@ Public Class form_NoteIcon
             Select Case CStr(item.Tag)
                 Case "Quit (Required)"
                     NotifyIcon1.Visible = False
-                    Application.Exit()
+                    Application.ExitThread()
                 Case "Configure (Required)"
                     Dim config As New form_Config
                     config.Show()

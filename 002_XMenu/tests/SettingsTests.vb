@@ -75,4 +75,31 @@ Public Class SettingsTests
             "Outlook.Application CreateItem(3).Display", "notepad.exe "}))
     End Sub
 
+    <Test>
+    Public Sub QuitEndsTheMessageLoopWhileTheSplashShows()
+        Dim splash As New form_Splash
+        splash.Show()
+        Dim tray As New form_NoteIcon
+        tray.generateMenu()
+        Dim loopEnded As Boolean = True
+        Dim watchdog As New Timer With {.Interval = 5000}
+        AddHandler watchdog.Tick, Sub()
+                                      loopEnded = False
+                                      Application.ExitThread()
+                                  End Sub
+        watchdog.Start()
+        Dim quit As New Timer With {.Interval = 100}
+        AddHandler quit.Tick, Sub()
+                                  quit.Dispose()
+                                  tray.cmenu_Tray.Items(0).PerformClick()
+                              End Sub
+        quit.Start()
+
+        Application.Run()
+        watchdog.Dispose()
+        splash.Dispose()
+        tray.Dispose()
+        Assert.That(loopEnded, [Is].True)
+    End Sub
+
 End Class
