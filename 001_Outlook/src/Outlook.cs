@@ -195,8 +195,8 @@ namespace Outlook
 			{
 				InspectorEvents_10_SinkHelper tmpSinkHelper;
 				// iCount is the size before removal, so iCount == 1 below means this removal
-				// empties the list.
-				int iCount = m_aEventSinkHelpers.Count;
+				// empties the list. With no list (nothing added yet, or all removed) it is 0.
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (InspectorEvents_10_SinkHelper)(m_aEventSinkHelpers[i]);
@@ -251,7 +251,7 @@ namespace Outlook
 			lock (this)
 			{
 				InspectorEvents_10_SinkHelper tmpSinkHelper;
-				int iCount = m_aEventSinkHelpers.Count;
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (InspectorEvents_10_SinkHelper)(m_aEventSinkHelpers[i]);
@@ -296,7 +296,7 @@ namespace Outlook
 			lock (this)
 			{
 				InspectorEvents_10_SinkHelper tmpSinkHelper;
-				int iCount = m_aEventSinkHelpers.Count;
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (InspectorEvents_10_SinkHelper)(m_aEventSinkHelpers[i]);
@@ -341,7 +341,7 @@ namespace Outlook
 			lock (this)
 			{
 				InspectorEvents_10_SinkHelper tmpSinkHelper;
-				int iCount = m_aEventSinkHelpers.Count;
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (InspectorEvents_10_SinkHelper)(m_aEventSinkHelpers[i]);
@@ -386,7 +386,7 @@ namespace Outlook
 			lock (this)
 			{
 				InspectorEvents_10_SinkHelper tmpSinkHelper;
-				int iCount = m_aEventSinkHelpers.Count;
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (InspectorEvents_10_SinkHelper)(m_aEventSinkHelpers[i]);
@@ -431,7 +431,7 @@ namespace Outlook
 			lock (this)
 			{
 				InspectorEvents_10_SinkHelper tmpSinkHelper;
-				int iCount = m_aEventSinkHelpers.Count;
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (InspectorEvents_10_SinkHelper)(m_aEventSinkHelpers[i]);
@@ -476,7 +476,7 @@ namespace Outlook
 			lock (this)
 			{
 				InspectorEvents_10_SinkHelper tmpSinkHelper;
-				int iCount = m_aEventSinkHelpers.Count;
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (InspectorEvents_10_SinkHelper)(m_aEventSinkHelpers[i]);
@@ -691,7 +691,7 @@ namespace Outlook
 			lock (this)
 			{
 				InspectorEvents_SinkHelper tmpSinkHelper;
-				int iCount = m_aEventSinkHelpers.Count;
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (InspectorEvents_SinkHelper)(m_aEventSinkHelpers[i]);
@@ -736,7 +736,7 @@ namespace Outlook
 			lock (this)
 			{
 				InspectorEvents_SinkHelper tmpSinkHelper;
-				int iCount = m_aEventSinkHelpers.Count;
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (InspectorEvents_SinkHelper)(m_aEventSinkHelpers[i]);
@@ -781,7 +781,7 @@ namespace Outlook
 			lock (this)
 			{
 				InspectorEvents_SinkHelper tmpSinkHelper;
-				int iCount = m_aEventSinkHelpers.Count;
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (InspectorEvents_SinkHelper)(m_aEventSinkHelpers[i]);
@@ -927,7 +927,7 @@ namespace Outlook
 			lock (this)
 			{
 				ResultsEvents_SinkHelper tmpSinkHelper;
-				int iCount = m_aEventSinkHelpers.Count;
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (ResultsEvents_SinkHelper)(m_aEventSinkHelpers[i]);
@@ -972,7 +972,7 @@ namespace Outlook
 			lock (this)
 			{
 				ResultsEvents_SinkHelper tmpSinkHelper;
-				int iCount = m_aEventSinkHelpers.Count;
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (ResultsEvents_SinkHelper)(m_aEventSinkHelpers[i]);
@@ -1017,7 +1017,7 @@ namespace Outlook
 			lock (this)
 			{
 				ResultsEvents_SinkHelper tmpSinkHelper;
-				int iCount = m_aEventSinkHelpers.Count;
+				int iCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i=0; i<iCount; i++)
 				{
 					tmpSinkHelper =  (ResultsEvents_SinkHelper)(m_aEventSinkHelpers[i]);

@@ -93,6 +93,7 @@ namespace Outlook.Tests
 			provider.remove_ItemRemove(handler);
 			Assert.That(container.Fire<ResultsEvents>(s => s.ItemRemove()), Is.EqualTo(0));
 			Assert.That(removes, Is.EqualTo(1));
+			Assert.DoesNotThrow(() => provider.remove_ItemRemove(handler), "a remove after the last one changes nothing");
 
 			provider.add_ItemRemove(handler);
 			Assert.That(container.Lookups, Is.EqualTo(2), "the first add after the last remove looks the point up again");

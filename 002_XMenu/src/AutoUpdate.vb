@@ -103,7 +103,8 @@ Public Class AutoUpdate
             Catch
             End Try
 
-            If rtnArr.GetValue(1) > String.Format("{0}", asmInfo.Version) Then
+            Dim serverVersion As Version = Nothing
+            If Version.TryParse(rtnArr.GetValue(1), serverVersion) AndAlso serverVersion > New Version(asmInfo.Version) Then
                 'ie Current Version (5.2.4.30) is less than (newer) than Version On Server (5.2.5.1), then ask to update.
                 rtnArr.SetValue("3", 0)
                 bUpdateStage3 = Me.AutoUpdate_Dialog(rtnArr.GetValue(2))

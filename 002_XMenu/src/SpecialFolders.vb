@@ -37,8 +37,8 @@ Module SpecialFolders
     Private Const CSIDL_FONTS As Integer = &H14
     Private Const CSIDL_SHELLNEW As Integer = &H15
 
-    Declare Function SHGetSpecialFolderLocation Lib "Shell32.dll" (ByVal hwndOwner As Long, ByVal nFolder As Long, ByVal pidl As ITEMIDLIST) As Long
-    Declare Function SHGetPathFromIDList Lib "Shell32.dll" Alias "SHGetPathFromIDListA" (ByVal pidl As Long, ByVal pszPath As String) As Long
+    Declare Function SHGetSpecialFolderLocation Lib "Shell32.dll" (ByVal hwndOwner As IntPtr, ByVal nFolder As Integer, ByRef pidl As ITEMIDLIST) As Integer
+    Declare Function SHGetPathFromIDList Lib "Shell32.dll" Alias "SHGetPathFromIDListA" (ByVal pidl As IntPtr, ByVal pszPath As String) As Integer
 
 
     '//' Returns a special folder path, such as CSIDL_DESKTOP

@@ -39,6 +39,7 @@ Public Class form_Config
 
     Private Sub btn_Indent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Indent.Click
 
+        If lbox_DisplayOrder.SelectedIndex < 0 Then Exit Sub
         Dim selAppend As String
         Dim selPos As Integer = lbox_DisplayOrder.SelectedIndex
         Dim selItem As String = lbox_DisplayOrder.SelectedItem.ToString
@@ -252,7 +253,8 @@ Public Class form_Config
         ' check.
         lbl_LastChecked.Text = myPrefs.GetSettingStr("AutoUpdate", "LastChecked", "Never")
         lbl_NewVersion.Text = myPrefs.GetSettingStr("AutoUpdate", "MostRecent", "Unknown")
-        If lbl_NewVersion.Text <> "Unknown" And lbl_NewVersion.Text > lbl_CurrentVersion.Text Then
+        Dim newestVersion As Version = Nothing
+        If lbl_NewVersion.Text <> "Unknown" AndAlso Version.TryParse(lbl_NewVersion.Text, newestVersion) AndAlso newestVersion > New Version(lbl_CurrentVersion.Text) Then
             btn_VersionCheck.Text = "Get Update Now"
         End If
         cbox_IconMenu.CheckState() = myPrefs.GetSettingStr("Preferences", "IconMenu", "1")

@@ -102,4 +102,17 @@ Public Class SettingsTests
         Assert.That(loopEnded, [Is].True)
     End Sub
 
+    <Test>
+    Public Sub SplashLogoPaintsLeavesItsImageFreeAndStopsWithTheSplash()
+        Dim unset As New WaterEffectPBox.WaterEffectControl With {.Size = New Drawing.Size(20, 20)}
+        Assert.DoesNotThrow(Sub() unset.DrawToBitmap(New Drawing.Bitmap(20, 20), unset.ClientRectangle), "paints before an image is set")
+        Dim splash As New form_Splash
+        Dim logo As WaterEffectPBox.WaterEffectControl = splash.sphereLogo
+        logo.DrawToBitmap(New Drawing.Bitmap(logo.Width, logo.Height), logo.ClientRectangle)
+        Assert.DoesNotThrow(Sub() logo.ImageBitmap.GetPixel(0, 0), "the image stays usable once set and painted")
+        Dim ripples As Timer = CType(GetType(WaterEffectPBox.WaterEffectControl).GetField("_effectTimer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(logo), Timer)
+        splash.Dispose()
+        Assert.That(ripples.Enabled, [Is].False, "disposing the splash stops the logo's timer")
+    End Sub
+
 End Class

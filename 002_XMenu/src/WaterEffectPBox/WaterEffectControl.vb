@@ -49,9 +49,7 @@ Namespace WaterEffectPBox
         End Function
 
         'Clean up any resources being used.
-        Protected Overloads Sub Dispose(ByVal disposing As Boolean)
-            ' Releases the lock the ImageBitmap setter took; _bmp stays locked until here.
-            _bmp.UnlockBits(_bmpBitmapData)
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
             If (disposing) Then
                 If components.Components.Count <> 0 Then
                     components.Dispose()
@@ -92,6 +90,7 @@ Namespace WaterEffectPBox
 
             ' We really should lock the image and create an array-address-indexed copy, but 
             ' for the purposes of this demo, it serves to simply clone it
+            If _bmp Is Nothing Then Exit Sub
             Dim PaintBitmap As Bitmap = DirectCast(_bmp.Clone(), Bitmap)
 
             Dim oldx As Integer, oldy As Integer
@@ -236,6 +235,7 @@ Namespace WaterEffectPBox
                 ReDim _bmpBytes(_bmpWidth * _bmpHeight * 4)
                 _bmpBitmapData = _bmp.LockBits(New Rectangle(0, 0, _bmpWidth, _bmpHeight), ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb)
                 Marshal.Copy(_bmpBitmapData.Scan0, _bmpBytes, 0, _bmpWidth * _bmpHeight * 4)
+                _bmp.UnlockBits(_bmpBitmapData)
             End Set
         End Property
 
