@@ -150,7 +150,7 @@ namespace Outlook
 			// The connection point comes back through an out parameter and is stored in the field
 			// only after the lookup returns.
 			m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-			m_ConnectionPoint = (UCOMIConnectionPoint)tmpConnectionPoint;
+			m_ConnectionPoint = tmpConnectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 			return;
 		}
@@ -563,7 +563,7 @@ namespace Outlook
 			// container.
 			Guid tmpIID = new Guid(0x2D9C6D57, 0xBD3C, 0x4275, 0xBE, 0xD2, 0x73, 0xF0, 0xED, 0xC1, 0x8C, 0xCE);
 			m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-			m_ConnectionPoint = (UCOMIConnectionPoint)tmpConnectionPoint;
+			m_ConnectionPoint = tmpConnectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 			return;
 		}
@@ -658,7 +658,7 @@ namespace Outlook
 			// Interface identifier that selects this provider's connection point.
 			Guid tmpIID = new Guid(0x0006307D, 0x0000, 0x0000, 0xC0, 0x00, 0x00, 0x00, 0x00, 0x00, 0x00, 0x46);
 			m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-			m_ConnectionPoint = (UCOMIConnectionPoint)tmpConnectionPoint;
+			m_ConnectionPoint = tmpConnectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 			return;
 		}
@@ -894,7 +894,7 @@ namespace Outlook
 			// Interface identifier that selects the result-events connection point.
 			Guid tmpIID = new Guid(0x0006300D, 0x0000, 0x0000, 0xC0, 0x00, 0x00, 0x00, 0x00, 0x00, 0x00, 0x46);
 			m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-			m_ConnectionPoint = (UCOMIConnectionPoint)tmpConnectionPoint;
+			m_ConnectionPoint = tmpConnectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 			return;
 		}
