@@ -130,23 +130,23 @@ Public Class AutoUpdate
     Public Function AutoUpdate_Dialog(ByVal targetURL As String) As Boolean
         'declaration
         Dim AutoUpdateForm As New AutoUpdate
-        Dim DialogResult As Boolean = False
+        Dim bUserAccepted As Boolean = False
 
 
         'load dialog
         If AutoUpdateForm.ShowDialog(Me) = System.Windows.Forms.DialogResult.Yes Then
-            DialogResult = True
+            bUserAccepted = True
 
             'open the download page in Internet Explorer
             Shell("C:\Program Files\Internet Explorer\iexplore.exe """ & Replace(targetURL, """", "%22") & """", AppWinStyle.NormalFocus, False)
 
         Else    'Not Now clicked
-            DialogResult = False
+            bUserAccepted = False
         End If
 
         AutoUpdateForm.Dispose()
 
-        Return DialogResult
+        Return bUserAccepted
     End Function
 
     Private Sub AutoUpdate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

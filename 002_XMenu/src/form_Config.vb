@@ -159,7 +159,7 @@ Public Class form_Config
 
     End Sub
 
-    Private Sub timer_FaderIn_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timer_FadeIn.Tick
+    Private Sub timer_FadeIn_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timer_FadeIn.Tick
         ' The timer keeps ticking until Opacity equals exactly 1.
         If Me.Opacity = 1 Then
             timer_FadeIn.Enabled = False
@@ -169,7 +169,7 @@ Public Class form_Config
         End If
     End Sub
 
-    Private Sub timer_FaderOut_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timer_FadeOut.Tick
+    Private Sub timer_FadeOut_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timer_FadeOut.Tick
         ' The timer keeps ticking until Opacity equals exactly 0.
         If Me.Opacity = 0 Then
             timer_FadeOut.Enabled = False

@@ -49,7 +49,7 @@ Public Class form_Splash
     End Sub
 
 
-    Private Sub timer_FaderIn_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles timer_FadeIn.Tick
+    Private Sub timer_FadeIn_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles timer_FadeIn.Tick
         ' Tenths never sum exactly to 1, but the form clamps the overshooting step to 1, so
         ' this test does end the fade.
         If Me.Opacity = 1 Then
@@ -60,7 +60,7 @@ Public Class form_Splash
         End If
     End Sub
 
-    Private Sub timer_FaderOut_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles timer_FadeOut.Tick
+    Private Sub timer_FadeOut_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles timer_FadeOut.Tick
         ' Form clamps Opacity to 0..1, so the step below zero lands exactly on 0 and the fade
         ' ends.
         If Me.Opacity = 0 Then

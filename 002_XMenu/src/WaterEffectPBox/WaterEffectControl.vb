@@ -43,7 +43,7 @@ Namespace WaterEffectPBox
 
         End Sub
 
-        Public Function b(ByVal bmp As Bitmap) As WaterEffectControl
+        Public Function WithImageBitmap(ByVal bmp As Bitmap) As WaterEffectControl
             Me.ImageBitmap = bmp
             Return Me
         End Function
