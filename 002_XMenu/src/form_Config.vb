@@ -212,16 +212,15 @@ Public Class form_Config
         ' Load Custom Entries
         Dim ckeys(,) As String
         Dim j As Integer
-        Dim index As Integer
 
         ckeys = myPrefs.GetSettingAll("CustomEntry")
         If Not (ckeys Is Nothing) Then
             For j = ckeys.GetLowerBound(0) To ckeys.GetUpperBound(0)
                 ' A stored value of "1" means checked, and any other value means unchecked.
                 If ckeys(j, 1) = "1" Then
-                    index = lbox_CustomItems.Items.Add(ckeys(j, 0), True)
+                    lbox_CustomItems.Items.Add(ckeys(j, 0), True)
                 Else
-                    index = lbox_CustomItems.Items.Add(ckeys(j, 0), False)
+                    lbox_CustomItems.Items.Add(ckeys(j, 0), False)
                 End If
             Next
         End If
@@ -262,7 +261,7 @@ Public Class form_Config
         cbox_HotkeyMenu.CheckState() = myPrefs.GetSettingStr("Preferences", "HotkeyMenu", "0")
         ' The hotkey is stored as the integer value of a Keys member. The default is used when no
         ' value is saved.
-        Dim mode As Keys = myPrefs.GetSettingInt("Preferences", "KeyCombo", 145)
+        Dim mode As Keys = myPrefs.GetSettingInt("Preferences", "KeyCombo", Keys.Scroll)
         ' Setting this text raises tbox_KeyComboInt.TextChanged, which fills the visible key name.
         tbox_KeyComboInt.Text = mode
 
@@ -415,7 +414,6 @@ Public Class form_Config
     Private Sub btn_Up_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Up.Click
         If lbox_DisplayOrder.SelectedIndex < 0 Then Exit Sub
         Dim selected_index As Integer = lbox_DisplayOrder.SelectedIndex
-        Dim selected_item As String = lbox_DisplayOrder.SelectedItem.ToString
         Dim selected_object As Object = lbox_DisplayOrder.SelectedItem
         lbox_DisplayOrder.Items.Remove(selected_object)
         lbox_DisplayOrder.Items.Insert(selected_index - 1, selected_object)
@@ -447,7 +445,6 @@ Public Class form_Config
     Private Sub btn_Down_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Down.Click
         If lbox_DisplayOrder.SelectedIndex < 0 Then Exit Sub
         Dim selected_index As Integer = lbox_DisplayOrder.SelectedIndex
-        Dim selected_item As String = lbox_DisplayOrder.SelectedItem.ToString
         Dim selected_object As Object = lbox_DisplayOrder.SelectedItem
         lbox_DisplayOrder.Items.Remove(selected_object)
         lbox_DisplayOrder.Items.Insert(selected_index + 1, selected_object)
@@ -497,7 +494,6 @@ Public Class form_Config
     Private Sub btn_VersionCheck_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_VersionCheck.Click
 
         Dim myData As Array
-        myData = Array.CreateInstance(GetType(String), 3)
         myData = myAutoUpdate.CheckForUpdate("XMenu", "Default")
         If myData.GetValue(0) = 2 Then
             lbl_UpdateStatus.Text = "Update Status: Version data received. You have the current version."

@@ -165,7 +165,7 @@ Public Class form_NoteIcon
         If hotKeyWindow Is Nothing Then hotKeyWindow = New vbAccelerator.Components.HotKey.HotKeyWindow
         If mode = "refresh" Then hotKeyWindow.RemoveHotKeys()
         If myPrefs.GetSettingStr("Preferences", "HotkeyMenu", "0") = "1" Then
-            hotKeyWindow.AddHotKey(myPrefs.GetSettingInt("Preferences", "KeyCombo", 145))
+            hotKeyWindow.AddHotKey(myPrefs.GetSettingInt("Preferences", "KeyCombo", Keys.Scroll))
         End If
     End Sub
 
