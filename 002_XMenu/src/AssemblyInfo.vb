@@ -14,8 +14,8 @@ Public Class AssemblyInfo
     Private myType As Type
 
     ''' <summary>
-    ''' Initialize a new instance of the class and
-    ''' define other to derived classes.
+    ''' Initialize a new instance of the class for
+    ''' the program's assembly.
     ''' </summary>
     Public Sub New()
 
@@ -24,7 +24,7 @@ Public Class AssemblyInfo
     End Sub ' New
 
     ''' <summary>
-    ''' Other to derived classes; gets the assemby
+    ''' Gets the assemby
     ''' name.
     ''' </summary>
     Public ReadOnly Property AsmName() As String
@@ -41,7 +41,7 @@ Public Class AssemblyInfo
     End Property ' ReadOnly Property AsmName() As String
 
     ''' <summary>
-    ''' Other to derived classes; gets the assembly's
+    ''' Gets the assembly's
     ''' full name.
     ''' </summary>
     Public ReadOnly Property AsmFQName() As String
@@ -58,7 +58,7 @@ Public Class AssemblyInfo
     End Property
 
     ''' <summary>
-    ''' Other to derived classes; gets the type of
+    ''' Gets the type of
     ''' configuration (i.e. 'Debug' or 'Release').
     ''' </summary>
     Public ReadOnly Property ConfigType() As String
@@ -80,7 +80,7 @@ Public Class AssemblyInfo
     End Property ' ReadOnly Property ConfigType() As String
 
     ''' <summary>
-    ''' Other to derived classes; gets the URL codebase
+    ''' Gets the URL codebase
     ''' of the executing file.
     ''' </summary>
     Public ReadOnly Property CodeBase() As String
@@ -94,7 +94,7 @@ Public Class AssemblyInfo
     End Property ' ReadOnly Property CodeBase() As String
 
     ''' <summary>
-    ''' Other to derived classes; gets the assembly's
+    ''' Gets the assembly's
     ''' copyright notice.
     ''' </summary>
     Public ReadOnly Property Copyright() As String
@@ -115,7 +115,7 @@ Public Class AssemblyInfo
     End Property ' ReadOnly Property Copyright() As String
 
     ''' <summary>
-    ''' Other to derived classes; gets the name of
+    ''' Gets the name of
     ''' the company.
     ''' </summary>
     Public ReadOnly Property Company() As String
@@ -136,7 +136,7 @@ Public Class AssemblyInfo
     End Property ' ReadOnly Property Company() As String
 
     ''' <summary>
-    ''' Other to derived classes; gets the assembly's
+    ''' Gets the assembly's
     ''' description (if any).
     ''' </summary>
     Public ReadOnly Property Description() As String
@@ -155,7 +155,7 @@ Public Class AssemblyInfo
     End Property ' ReadOnly Property Description() As String
 
     ''' <summary>
-    ''' Other to derived classes; gets the assembly's
+    ''' Gets the assembly's
     ''' product name.
     ''' </summary>
     Public ReadOnly Property Product() As String
@@ -175,7 +175,7 @@ Public Class AssemblyInfo
     End Property ' ReadOnly Property Product() As String
 
     ''' <summary>
-    ''' Other to derived classes; gets the assembly's
+    ''' Gets the assembly's
     ''' title.
     ''' </summary>
     Public ReadOnly Property Title() As String
@@ -195,7 +195,7 @@ Public Class AssemblyInfo
     End Property ' ReadOnly Property Title() As String
 
     ''' <summary>
-    ''' Other to derived classes; gets the assembly's
+    ''' Gets the assembly's
     ''' full version number.
     ''' </summary>
     Public ReadOnly Property Version() As String
@@ -212,7 +212,7 @@ Public Class AssemblyInfo
     End Property ' ReadOnly Property Version() As String
 
     ''' <summary>
-    ''' Other to derived classes; gets the major
+    ''' Gets the major
     ''' portion of the assembly's version number.
     ''' </summary>
     Public ReadOnly Property VersionMajor() As String
@@ -229,7 +229,7 @@ Public Class AssemblyInfo
     End Property ' ReadOnly Property VersionMajor() As String
 
     ''' <summary>
-    ''' Other to derived classes; gets the minor
+    ''' Gets the minor
     ''' portion of the assembly's version number.
     ''' </summary>
     Public ReadOnly Property VersionMinor() As String
